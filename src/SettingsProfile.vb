@@ -271,4 +271,49 @@ Public Class SettingsProfile
 
     End Sub
 
+    ''' <summary>
+    ''' Copies every setting of a profile kept by an earlier version. Field names become field
+    ''' constants through hostApp; templates and sort choices are copied for report types 0 to 6.
+    ''' </summary>
+    Public Sub InitializeFromOldProfile(ByVal oldProfile As ProfileData, ByVal hostApp As Object)
+        Dim iReportType As Integer = oldProfile.optRptType
+
+        With oldProfile
+            ProfileName = .ProfileName
+            TemplateLoc = .txtTemplateLoc
+            SaveLoc = .txtSaveLoc
+            MSIDField = SafeFieldNameToFieldConst(hostApp, .cbMSIDField)
+            TargetField = SafeFieldNameToFieldConst(hostApp, .cbTargetField)
+            IPTField = SafeFieldNameToFieldConst(hostApp, .cbIPTField)
+            FloatField = SafeFieldNameToFieldConst(hostApp, .cbFloatField)
+            EmptyTextField = SafeFieldNameToFieldConst(hostApp, .cbEmptyTextField)
+            EmptyNumberField = SafeFieldNameToFieldConst(hostApp, .cbEmptyNumberField)
+            CamPercField = SafeFieldNameToFieldConst(hostApp, .cbCAMPercField)
+            If .cbProgressType = "Status Date" Then
+                ProgressType = .cbProgressType
+            Else
+                ProgressType = SafeFieldNameToFieldConst(hostApp, .cbProgressType)
+            End If
+            Threshold = .txtThresh_Impact
+            TARThresh = .txtThresh_Risk
+            LADate = .txtLADate
+            OptSA = .optSA
+            LookIn = .txtLookIn
+            SubDir = .chkSubDir
+
+            For n = 0 To 6
+                .optRptType = n
+                LastUsedTemplates(n) = .cbTemplate
+                SortOrders(n) = .cbSortOrder
+                SortFieldLists(n) = .SortFieldList
+                For lSortOpt = 0 To 3
+                    SortFields(n, lSortOpt) = .cbSortField(lSortOpt)
+                    SortTypes(n, lSortOpt) = .cbSortType(lSortOpt)
+                Next
+            Next
+            .optRptType = iReportType
+        End With
+        OptRptType = iReportType
+    End Sub
+
 End Class

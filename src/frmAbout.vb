@@ -1,7 +1,7 @@
 Imports System.IO
 Imports System.IO.File
 
-Public Class frmAbout
+Partial Public Class frmAbout
 
     Private Sub frmAbout_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Dim strPath As String = GetCommonDocuments() & "\OBTEREL Tools\TaskReview2024.OAK"

@@ -1,4 +1,4 @@
-Public Class frmError
+Partial Public Class frmError
 
     Private Sub btnClose_Click(sender As Object, e As EventArgs) Handles btnClose.Click
         Me.Close()

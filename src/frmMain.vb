@@ -13,7 +13,7 @@ Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 ''' OptRptType: 0 slipped, 1 slipped from status date, 2 slipped with look-ahead, 3 look-ahead, 4
 ''' completed, 5 interfaces, 6 tasks at risk.
 ''' </summary>
-Public Class frmMain
+Partial Public Class frmMain
     Public AppInstance As Object 'AddinExpress.MSO.ADXAddinModule
     Private Const USERGUIDEFILENAME As String = "Task Review 2024 Help Documentation.pdf"
     ''' <summary>
@@ -838,5 +838,7 @@ ErrHandler:
 
     Private Sub ExitToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitToolStripMenuItem.Click
         Me.Close()
+    End Sub
+    Private Sub btnRun_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
     End Sub
 End Class

@@ -9,7 +9,7 @@ Imports Microsoft.VisualBasic.Compatibility.VB6
 
 Imports MSProject = Microsoft.Office.Interop.MSProject
 
-Public Class frmSettings
+Partial Public Class frmSettings
 #Region "Private Declarations"
     Private Declare Sub CoTaskMemFree Lib "ole32.dll" (ByVal hMem As Long)
     Private Declare Function lstrcat Lib "kernel32" Alias "lstrcatA" (ByVal lpString1 As String, ByVal lpString2 As String) As Long

@@ -1,6 +1,6 @@
 Imports Microsoft.Office.Interop
 
-Public Class frmSplash
+Partial Public Class frmSplash
 
     Public AppInstance As Object   ' Application instance
 

@@ -1,0 +1,3 @@
+Partial Public Class frmExport
+    Inherits Form
+End Class
