@@ -106,9 +106,9 @@ Module Common
     ''' Fills the form's cbProfile with the profile files and selects the last used profile, with
     ''' bSettingProfile raised so that no profile switch fires.
     ''' </summary>
-    Public Sub LoadProfiles(ByVal frm As Object)
+    Public Sub LoadProfiles(ByVal frm As Form)
         Dim sFiles() As String = {}
-        Dim cbProfile As ComboBox = frm.cbProfile
+        Dim cbProfile As ComboBox = frm.Controls.Find("cbProfile", True)(0)
 
         bSettingProfile = True
         cbProfile.Items.Clear()

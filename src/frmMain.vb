@@ -839,6 +839,150 @@ ErrHandler:
     Private Sub ExitToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitToolStripMenuItem.Click
         Me.Close()
     End Sub
+    ''' <summary>
+    ''' Run Report: checks the choices, saves them to the profile, filters the schedule for the IPT
+    ''' and charts each selected task as one row of the template in Milestones. TR columns hold the
+    ''' variance against the previous period's schedule that the user picks.
+    ''' </summary>
     Private Sub btnRun_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim settings As SettingsProfile
+        Dim sMsg As String = ""
+        Dim sIPT As String
+        Dim iReport As Integer
+        Dim bMilestonesSet As Boolean
+        Dim oTask As Object
+        Dim oMiles As Object
+        Dim iRow As Integer
+        Dim iCol As Integer
+        Dim iSortCols(2) As Integer
+        Dim iSortTypes(2) As Integer
+        Dim ctlCombo As ComboBox
+        Dim sChart As String = ""
+        Dim lIPTs As New List(Of String)
+
+10:     On Error GoTo ErrHandler
+
+20:     settings = SettingsProfile.Read(SettingsProfile.LastUsedProfile)
+30:     iReport = GetSelectedReport()
+40:     sIPT = Trim(txtRunIPT.Text)
+50:     If settings Is Nothing Then
+60:         sMsg = "Please create a Settings Profile before selecting a Report Type. To do so, click the Tools menu and then select Settings."
+70:     ElseIf iReport = -1 Then
+80:         sMsg = "You must select a report type to run"
+90:     ElseIf cbTemplate.Text = "Please Select the Template to Use" Or cbTemplate.Text = "" Then
+100:        sMsg = "You must select a template file to use for the report"
+110:    ElseIf Not IO.File.Exists(settings.TemplateLoc & "\" & cbTemplate.Text & ".MTP") Then
+120:        sMsg = "Cannot find Milestone template " & settings.TemplateLoc & "\" & cbTemplate.Text & ".MTP"
+130:    ElseIf sIPT = "" Then
+140:        sMsg = "You must enter the IPT / Organization to report on"
+150:    ElseIf iReport >= 2 And iReport <= 5 And Not IsDate(txtLADate.Text) Then
+160:        sMsg = "You must enter a valid look ahead date for this report"
+170:    ElseIf Not bMilesInstalled Then
+180:        sMsg = "Milestones Professional was not detected. Milestones must be installed to create charts."
+190:    End If
+200:    If sMsg <> "" Then
+210:        Call ShowMessage(sMsg)
+220:        Exit Sub
+230:    End If
+
+        'save the choices to the profile
+240:    btnRun.Enabled = False
+250:    settings.RetrieveReportOptions()
+260:    iOptRptType = iReport
+270:    settings.OptRptType = iReport
+280:    settings.LADate = txtLADate.Text
+290:    settings.LastUsedTemplate = cbTemplate.Text
+300:    For iCol = 0 To 2
+310:        settings(iCol) = CType(grpTemplateOpts.Controls("cbSortField" & iCol + 1), ComboBox).SelectedIndex
+320:        settings.SortType(iCol) = CType(grpTemplateOpts.Controls("cbSortType" & iCol + 1), ComboBox).SelectedIndex
+330:    Next iCol
+340:    settings.SortOrder = cbSortOrder.SelectedIndex
+350:    sMilesTemplate = settings.TemplateLoc & "\" & cbTemplate.Text & ".MTP"
+360:    sReportName = cbTemplate.Text
+370:    If Not GetandCheck_Template_Fields(settings) Then GoTo Done
+380:    settings.Save()
+390:    SetGlobals(settings)
+
+400:    sStatusDate = Format(objProject.ActiveProject.StatusDate, "M/d/yyyy")
+410:    sCurrentFile = objProject.ActiveProject.Name
+420:    sPeriodVarianceFile = ""
+430:    iOptSA = If(rbtnIncLA.Checked, 1, 0)
+440:    For Each oTask In objProject.ActiveProject.Tasks
+450:        If Not oTask Is Nothing Then
+460:            If oTask.GetField(iIPTFieldID) <> "" And Not lIPTs.Contains(oTask.GetField(iIPTFieldID)) Then lIPTs.Add(oTask.GetField(iIPTFieldID))
+470:        End If
+480:    Next oTask
+490:    IPTArr = lIPTs.ToArray()
+
+500:    If Not setDisplayAndSetControls() Then GoTo Done
+510:    Call Do_OutlineShowAllTasks()
+520:    If iReport = 6 Then
+530:        bMilestonesSet = Set_Milestones()
+            'the float in days is what the tasks at risk filter tests against the threshold
+540:        For Each oTask In objProject.ActiveProject.Tasks
+550:            If Not oTask Is Nothing Then oTask.SetField(iEmptyNumberFieldID, CStr(Val(oTask.GetField(iFloatFieldID))))
+560:        Next oTask
+570:    ElseIf iReport = 5 Then
+580:        Call Interfaces()
+590:    End If
+
+        'the previous period's schedule for the TR columns
+600:    If Field_Defined("TR", False) Then
+610:        Dim dlgPeriod As New OpenFileDialog
+620:        dlgPeriod.Title = "Choose the previous period's schedule for the period variance"
+630:        If dlgPeriod.ShowDialog() = DialogResult.OK Then
+640:            objProject.FileOpen(dlgPeriod.FileName)
+650:            sPeriodVarianceFile = objProject.ActiveProject.Name
+660:            objProject.WindowActivate(sCurrentFile)
+670:        End If
+680:    End If
+
+690:    If Not FilterFile(sIPT, "equals", False) Then GoTo Restore
+700:    If Not AreThereRecords() Then
+710:        Call ShowMessage("No tasks were found for " & sIPT & " in this report.")
+720:        GoTo Restore
+730:    End If
+740:    objProject.SelectSheet()
+
+        'one chart row per selected task
+750:    oMiles = CreateObject("Milestones")
+760:    oMiles.Use20Columns()
+770:    oMiles.Template(sMilesTemplate)
+780:    For Each oTask In objProject.ActiveSelection.Tasks
+790:        If Not oTask Is Nothing Then
+800:            iRow = iRow + 1
+810:            For iCol = 1 To 20
+820:                If vColumns(iCol, 1) = "standard" Then
+830:                    oMiles.SetCellValue(iRow, iCol, oTask.GetField(vColumns(iCol, 2)))
+840:                ElseIf vColumns(iCol, 1) = "custom" And sPeriodVarianceFile <> "" Then
+850:                    oMiles.SetCellValue(iRow, iCol, GetPeriodVarianceValue(oTask.UniqueID, vColumns(iCol, 0)))
+860:                End If
+870:            Next iCol
+880:        End If
+890:    Next oTask
+900:    For iCol = 0 To 2
+910:        ctlCombo = CType(grpTemplateOpts.Controls("cbSortField" & iCol + 1), ComboBox)
+920:        iSortCols(iCol) = VB6.GetItemData(ctlCombo, ctlCombo.SelectedIndex)
+930:        iSortTypes(iCol) = CType(grpTemplateOpts.Controls("cbSortType" & iCol + 1), ComboBox).SelectedIndex
+940:    Next iCol
+950:    oMiles.SortRows(iSortCols, iSortTypes, cbSortOrder.Text = "Ascending")
+960:    sChart = sSaveLocation & "\" & sReportName & " - " & ClearInvalidFilenameChars(sIPT, "") & sMilesVersion
+970:    oMiles.SaveAs(sChart)
+980:    oMiles.Close("NoSave")
+990:    oMiles = Nothing
+
+Restore:
+1000:   If bMilestonesSet Then Call Restore_Milestones()
+1010:   Call restoreDisplayAndControls()
+1020:   If sChart <> "" Then Call ShowMessage("The chart was saved as " & sChart)
+
+Done:
+1030:   btnRun.Enabled = True
+1040:   On Error GoTo 0
+1050:   Exit Sub
+
+ErrHandler:
+1060:   btnRun.Enabled = True
+1070:   Call ShowError(Erl, Err.Number & "-" & Err.Description, "btnRun_Click", "frmMain", "")
     End Sub
 End Class

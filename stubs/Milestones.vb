@@ -2,7 +2,8 @@
 ' had here. A template (.MTP) is plain text of its own: one line per column, "ColumnTag|HeadingLine1|
 ' HeadingLine2". A saved chart is plain text a person can read: the headings, then one row per task,
 ' the cells separated by tabs.
-Imports System.Globalization
+Imports System.Reflection
+Imports Microsoft.Win32
 
 <ProgId("Milestones")>
 Public Class Milestones
@@ -10,6 +11,21 @@ Public Class Milestones
     Private ReadOnly dRows As New SortedDictionary(Of Integer, Dictionary(Of Integer, String))
     Private lOrder As List(Of Integer)
     Private iColumnCount As Integer = 10
+
+    ''' <summary>
+    ''' What the installer registers under HKLM\Software\Classes: the ProgID and the .mlp data file
+    ''' extension. Mono keeps each key as a folder and lower-cases the names it makes, so there the
+    ''' ProgID's folder is made again in its own case.
+    ''' </summary>
+    Public Shared Sub Register()
+        Using oClasses As RegistryKey = Registry.LocalMachine.CreateSubKey("Software\Classes")
+            oClasses.CreateSubKey("Milestones").Close()
+            oClasses.CreateSubKey(".mlp").Close()
+            Dim oHandle = GetType(RegistryKey).GetField("handle", BindingFlags.NonPublic Or BindingFlags.Instance)?.GetValue(oClasses)
+            Dim oDir = oHandle?.GetType().GetField("Dir")
+            If oDir IsNot Nothing Then Directory.CreateDirectory(Path.Combine(CStr(oDir.GetValue(oHandle)), "Milestones"))
+        End Using
+    End Sub
 
     Public Sub Use20Columns()
         iColumnCount = 20

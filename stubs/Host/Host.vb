@@ -2,18 +2,13 @@
 ' the schedule named on its command line in the Microsoft Project stand-in (none given: no project
 ' open), registers what the add-in looks for of Milestones as its installer would, and runs the
 ' Task Review command as the host's button would.
-Imports Microsoft.Win32
-
 Module Host
     <STAThread>
     Sub Main(ByVal args As String())
         Dim oProject As New Microsoft.Office.Interop.MSProject.Application
         If args.Length > 0 Then oProject.FileOpen(args(0))
 
-        Using oClasses As RegistryKey = Registry.LocalMachine.CreateSubKey("Software\Classes")
-            oClasses.CreateSubKey("Milestones").Close()
-            oClasses.CreateSubKey(".mlp").Close()
-        End Using
+        Milestones.Register()
 
         Dim oAddin As New TaskReview2024.AddinModule With {.HostApplication = oProject}
         Try
