@@ -34,10 +34,12 @@ Friend Class ModalDialogs
                 If oText IsNot Nothing Then oText.Text = InputText
             End If
             Dim oButton = oControls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = Answer)
+            Dim oResult As DialogResult = DialogResult.OK
             If oButton IsNot Nothing Then
                 oButton.PerformClick()
             Else
-                f.DialogResult = DirectCast([Enum].Parse(GetType(DialogResult), Answer), DialogResult)
+                If Not [Enum].TryParse(Answer, oResult) Then oResult = DialogResult.OK
+                f.DialogResult = oResult
             End If
         Next
     End Sub
