@@ -1,0 +1,98 @@
+Public Class SettingsTests
+    Inherits TestBase
+
+    Private Function ShowSettings() As frmSettings
+        Dim oForm As New frmSettings With {.mainForm = ShowMain()}
+        oForm.Show()
+        Return oForm
+    End Function
+
+    Private Shared Sub Choose(ByVal cb As ComboBox, ByVal sText As String)
+        cb.SelectedIndex = cb.FindStringExact(sText)
+    End Sub
+
+    ''' <summary>The sample's field choices, picked in the dialog as a user would.</summary>
+    Private Sub FillForm(ByVal oForm As frmSettings)
+        oForm.txtTemplateLoc.Text = Path.Combine(StubsDir, "Templates")
+        oForm.txtSaveLoc.Text = SaveDir
+        Choose(oForm.cbMSIDFIeld, "Text2 (Milestone ID)")
+        Choose(oForm.cbTargetField, "Date1 (Need Date)")
+        Choose(oForm.cbIPTField, "Text1 (IPT)")
+        Choose(oForm.cbFloatField, "Text3 (Float)")
+        Choose(oForm.cbEmptyTextField, "Text4")
+        Choose(oForm.cbEmptyNumberField, "Number1")
+        Choose(oForm.cbCAMPercField, "Number2 (CAM % Complete)")
+        Choose(oForm.cbProgressType, "% Complete")
+        oForm.txtThresh_Impact.Text = "0"
+        oForm.txtThresh_Risk.Text = "-2"
+    End Sub
+
+    <Fact>
+    Public Sub CheckAndSaveSettings_SavesTheProfileReadBackByRead()
+        Using oDialogs As New ModalDialogs
+            Dim oForm = ShowSettings()
+            Assert.Equal("Profile Saved to Schedule: Default Profile", oForm.lblLastSavedProfile.Text)
+            Assert.Equal(53, oForm.cbTargetField.Items.Count)
+            FillForm(oForm)
+            Assert.True(oForm.CheckAndSaveSettings("Saved"), oDialogs.AllText)
+            oForm.Close()
+        End Using
+        Assert.Equal("Saved", SettingsProfile.LastUsedProfile)
+        Dim oRead = SettingsProfile.Read("Saved")
+        Assert.Equal(Field("Text2"), oRead.MSIDField)
+        Assert.Equal(Field("Date1"), oRead.TargetField)
+        Assert.Equal(Field("Number2"), oRead.CamPercField)
+        Assert.Equal(Field("% Complete"), oRead.ProgressType)
+        Assert.Equal("-2", oRead.TARThresh)
+        Assert.Equal(SaveDir, oRead.SaveLoc)
+    End Sub
+
+    <Fact>
+    Public Sub CheckAndSaveSettings_RefusesBadInputWithItsMessages()
+        Using oDialogs As New ModalDialogs
+            Dim oForm = ShowSettings()
+            FillForm(oForm)
+            oForm.txtSaveLoc.Text = Path.Combine(SaveDir, "missing")
+            oForm.cbMSIDFIeld.SelectedIndex = -1
+            oForm.txtThresh_Risk.Text = "many"
+            Choose(oForm.cbFloatField, "Text1 (IPT)")
+            Assert.False(oForm.CheckAndSaveSettings("Bad"))
+            oForm.Close()
+            Assert.Contains("-- The save location entered is not valid", oDialogs.AllText)
+            Assert.Contains("-- Field identifying the milestone is invalid", oDialogs.AllText)
+            Assert.Contains("-- You must enter a threshold for the Tasks at Risk", oDialogs.AllText)
+            Assert.Contains("-- The field Text1 is chosen more than once", oDialogs.AllText)
+            Assert.DoesNotContain("template location", oDialogs.AllText)
+        End Using
+        Assert.Null(SettingsProfile.Read("Bad"))
+    End Sub
+
+    <Fact>
+    Public Sub ImportPriorProfiles_MakesAProfileFileWithFieldConstants()
+        Const sRoot As String = "Software\OBTEREL\TaskReview\Profiles"
+        RegistryManip.SaveRegSetting(sRoot, "\weekly review", "cbIPTField", "Text1")
+        RegistryManip.SaveRegSetting(sRoot, "\weekly review", "cbProgressType", "Status Date")
+        RegistryManip.SaveRegSetting(sRoot, "\weekly review", "fldTARThresh", "4")
+        RegistryManip.SaveRegSetting(sRoot, "\weekly review", "2cbTemplate", "Standard Columns")
+        RegistryManip.SaveRegSetting(sRoot, "\weekly review", "2cbSortfield1", 3)
+        RegistryManip.SaveRegSetting(sRoot, "\weekly review", "2cbSortType1", 2)
+        Dim oAddin As New AddinModule With {.HostApplication = Project}
+
+        Using oDialogs As New ModalDialogs
+            oDialogs.Answer = "Yes"
+            Dim oForm = ShowSettings()
+            oForm.ConvertToolStripMenuItem.PerformClick()
+            Assert.Contains("You imported 1 old profiles", oDialogs.AllText)
+            Assert.Contains("weekly review", oForm.cbProfile.Items.Cast(Of String)())
+            oForm.Close()
+        End Using
+        Dim oRead = SettingsProfile.Read("weekly review")
+        Assert.Equal(Field("Text1"), oRead.IPTField)
+        Assert.Equal("Status Date", oRead.ProgressType)
+        Assert.Equal("4", oRead.TARThresh)
+        oRead.RetrieveReportOptions()
+        Assert.Equal("Standard Columns", oRead.LastUsedTemplates(2))
+        Assert.Equal(3, oRead.SortFields(2, 1))
+        Assert.Equal(2, oRead.SortTypes(2, 1))
+    End Sub
+End Class
