@@ -561,7 +561,9 @@ ErrHandler:
 
 360:        If CheckAndSaveSettings(sRes) Then
 370:            With cbProfile
+                bSettingProfile = True
 380:                .Items.Remove(sOldProfileName)
+                bSettingProfile = False
 390:                .Items.Add(sRes)
 400:                .SelectedIndex = .Items.Count - 1
 410:            End With
@@ -614,7 +616,9 @@ ErrHandler:
 280:            Exit Sub
 290:        End If
 
+            bSettingProfile = True
 300:        cbProfile.Items.Remove(ProfileToDelete)
+            bSettingProfile = False
 310:        cbProfile.SelectedIndex = cbProfile.FindString("Default Profile")
 320:    Catch ex As Exception
 330:        ShowError(Erl, Err.Number & "-" & Err.Description, sSUB, "frmSettings", "")

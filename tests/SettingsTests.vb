@@ -95,4 +95,21 @@ Public Class SettingsTests
         Assert.Equal(3, oRead.SortFields(2, 1))
         Assert.Equal(2, oRead.SortTypes(2, 1))
     End Sub
+    <Fact>
+    Public Sub DeleteProfile_RemovesTheSelectedEntryAndSelectsDefault()
+        SaveSampleProfile()
+        SaveSampleProfile("Second")
+        Using oDialogs As New ModalDialogs
+            oDialogs.Answer = "Yes"
+            Dim oForm = ShowSettings()
+            Assert.Equal("Second", oForm.cbProfile.Text)
+            oForm.DeleteToolStripMenuItem.PerformClick()
+            Assert.DoesNotContain("Error Details", oDialogs.AllText)
+            Assert.Equal("Default Profile", oForm.cbProfile.Text)
+            Assert.Equal(1, oForm.cbProfile.Items.Count)
+            oForm.Close()
+        End Using
+        Assert.Null(SettingsProfile.Read("Second"))
+        Assert.Equal("Default Profile", SettingsProfile.LastUsedProfile)
+    End Sub
 End Class
