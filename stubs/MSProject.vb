@@ -168,7 +168,6 @@ Namespace Microsoft.Office.Interop.MSProject
         ''' <summary>Compares as dates, then as numbers ("100%", "(5)" for -5), else as text.</summary>
         Public Shared Function Matches(ByVal sField As String, ByVal sTest As String, ByVal sValue As String) As Boolean
             If sTest = "contains" Then Return InStr(sField, sValue, CompareMethod.Text) > 0
-            If sTest = "does not contain" Then Return InStr(sField, sValue, CompareMethod.Text) = 0
             Dim iCompare As Integer
             Dim dLeft, dRight As Double
             Dim bDates = IsDate(sField) And IsDate(sValue)
@@ -449,11 +448,6 @@ Namespace Microsoft.Office.Interop.MSProject
         Public ReadOnly Property UniqueID As Integer
             Get
                 Return CInt(Values("Unique ID"))
-            End Get
-        End Property
-        Public ReadOnly Property Name As String
-            Get
-                Return GetFieldText("Name")
             End Get
         End Property
         Public ReadOnly Property Summary As Boolean
