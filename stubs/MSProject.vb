@@ -259,38 +259,15 @@ Namespace Microsoft.Office.Interop.MSProject
     End Class
 
     Public Class Projects
-        Implements IEnumerable(Of Project)
-        Private ReadOnly lProjects As New List(Of Project)
-
-        Public ReadOnly Property Count As Integer
-            Get
-                Return lProjects.Count
-            End Get
-        End Property
+        Inherits List(Of Project)
 
         ''' <summary>By position from 1, or by name.</summary>
-        Default Public ReadOnly Property Item(ByVal Index As Object) As Project
+        Default Public Shadows ReadOnly Property Item(ByVal Index As Object) As Project
             Get
-                If TypeOf Index Is String Then Return lProjects.First(Function(p) String.Equals(p.Name, CStr(Index), StringComparison.OrdinalIgnoreCase))
-                Return lProjects(CInt(Index) - 1)
+                If TypeOf Index Is String Then Return Find(Function(p) String.Equals(p.Name, CStr(Index), StringComparison.OrdinalIgnoreCase))
+                Return MyBase.Item(CInt(Index) - 1)
             End Get
         End Property
-
-        Friend Sub Add(ByVal oProject As Project)
-            lProjects.Add(oProject)
-        End Sub
-
-        Friend Sub Remove(ByVal oProject As Project)
-            lProjects.Remove(oProject)
-        End Sub
-
-        Public Function GetEnumerator() As IEnumerator(Of Project) Implements IEnumerable(Of Project).GetEnumerator
-            Return lProjects.GetEnumerator()
-        End Function
-
-        Private Function GetEnumerator1() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return GetEnumerator()
-        End Function
     End Class
 
     Public Class Project
@@ -353,42 +330,24 @@ Namespace Microsoft.Office.Interop.MSProject
     End Class
 
     Public Class Tasks
-        Implements IEnumerable(Of Task)
-        Private ReadOnly lTasks As New List(Of Task)
+        Inherits List(Of Task)
 
         Public Sub New(Optional ByVal oTasks As IEnumerable(Of Task) = Nothing)
-            If oTasks IsNot Nothing Then lTasks.AddRange(oTasks)
+            If oTasks IsNot Nothing Then AddRange(oTasks)
         End Sub
 
-        Public ReadOnly Property Count As Integer
+        ''' <summary>By task ID.</summary>
+        Default Public Shadows ReadOnly Property Item(ByVal Index As Object) As Task
             Get
-                Return lTasks.Count
-            End Get
-        End Property
-
-        Default Public ReadOnly Property Item(ByVal Index As Object) As Task
-            Get
-                Return lTasks.First(Function(t) t.ID = CInt(Index))
+                Return Find(Function(t) t.ID = CInt(Index))
             End Get
         End Property
 
         Public ReadOnly Property UniqueID(ByVal Index As Object) As Task
             Get
-                Return lTasks.First(Function(t) t.UniqueID = CInt(Index))
+                Return Find(Function(t) t.UniqueID = CInt(Index))
             End Get
         End Property
-
-        Friend Sub Add(ByVal oTask As Task)
-            lTasks.Add(oTask)
-        End Sub
-
-        Public Function GetEnumerator() As IEnumerator(Of Task) Implements IEnumerable(Of Task).GetEnumerator
-            Return lTasks.GetEnumerator()
-        End Function
-
-        Private Function GetEnumerator1() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return GetEnumerator()
-        End Function
     End Class
 
     Public Class Selection
