@@ -30,7 +30,7 @@ Module Common
 
     Public iOptRptType As Integer
     Public iOptSA As Integer
-    Public iPMThreshold As Integer
+    Public iPMThreshold As String
     Public iCalculationMode As Integer
 
     Public sLADate As String
@@ -117,6 +117,7 @@ Module Common
         For Each sFile As String In sFiles
             cbProfile.Items.Add(Path.GetFileNameWithoutExtension(sFile))
         Next
+        If cbProfile.FindStringExact(SettingsProfile.LastUsedProfile) < 0 Then cbProfile.Items.Add(SettingsProfile.LastUsedProfile)
         cbProfile.SelectedIndex = cbProfile.FindStringExact(SettingsProfile.LastUsedProfile)
         bSettingProfile = False
     End Sub
@@ -215,8 +216,8 @@ ErrHandler:
     Private Const INVALIDFILECHARS As String = "\/:*?""<>|"
 
     Public Function IsValidFullFileName(ByVal sDir As String, ByVal sFile As String) As Boolean
-        If Trim(sFile) = "" Or Len(Path.Combine(sDir, sFile)) >= 260 Then Return False
-        Return ClearInvalidFilenameChars(sFile, "") = sFile
+        If Trim(sFile) = "" Or ClearInvalidFilenameChars(sFile, "") <> sFile Then Return False
+        Return Len(Path.Combine(sDir, sFile)) < 260
     End Function
 
     Public Function ClearInvalidFilenameChars(ByVal sName As String, ByVal sWith As String) As String

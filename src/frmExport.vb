@@ -84,7 +84,7 @@ Partial Public Class frmExport
 100:    oPresentation = oPowerPoint.Presentations.Add()
 110:    For Each oItem As ListViewItem In lvCharts.CheckedItems
 120:        oSlide = oPresentation.Slides.Add(oPresentation.Slides.Count + 1, 12)
-130:        oSlide.Shapes.AddOLEObject(CStr(oItem.Tag))
+130:        oSlide.Shapes.AddOLEObject(FileName:=CStr(oItem.Tag))
 140:    Next
 150:    sPresentation = Path.Combine(txtLookIn.Text, "Task Review Charts " & Format(Now, "yyyy-MM-dd HHmmss") & ".pptx")
 160:    oPresentation.SaveAs(sPresentation)

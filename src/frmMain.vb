@@ -324,10 +324,11 @@ ErrHandler:
 180:    End If
 
 190:    iOptRptType = settings.OptRptType
-200:    For Each ctlControl In Me.Controls
+200:    For Each ctlControl In grpReportType.Controls.Cast(Of Control)().Concat(grpSubSlippedAct.Controls.Cast(Of Control)())
 210:        If Microsoft.VisualBasic.Left(ctlControl.Name, 4) = "rbtn" Then
 
-                If CInt(ctlControl.Tag) = iOptRptType Then
+                If CInt(ctlControl.Tag) = settings.OptRptType Then
+                    If ctlControl.Parent Is grpSubSlippedAct Then rbtnSlippedActs.Checked = True
 220:                ctlRadioButton = CType(ctlControl, RadioButton)
 230:                ctlRadioButton.Checked = True
 240:            End If
@@ -850,6 +851,7 @@ ErrHandler:
         Dim sIPT As String
         Dim iReport As Integer
         Dim bMilestonesSet As Boolean
+        Dim bDisplaySet As Boolean
         Dim oTask As Object
         Dim oMiles As Object
         Dim iRow As Integer
@@ -906,6 +908,7 @@ ErrHandler:
 400:    sStatusDate = Format(objProject.ActiveProject.StatusDate, "M/d/yyyy")
 410:    sCurrentFile = objProject.ActiveProject.Name
 420:    sPeriodVarianceFile = ""
+        Erase HandoffArr
 430:    iOptSA = If(rbtnIncLA.Checked, 1, 0)
 440:    For Each oTask In objProject.ActiveProject.Tasks
 450:        If Not oTask Is Nothing Then
@@ -914,13 +917,14 @@ ErrHandler:
 480:    Next oTask
 490:    IPTArr = lIPTs.ToArray()
 
-500:    If Not setDisplayAndSetControls() Then GoTo Done
+500:    bDisplaySet = setDisplayAndSetControls()
+        If Not bDisplaySet Then GoTo Done
 510:    Call Do_OutlineShowAllTasks()
 520:    If iReport = 6 Then
 530:        bMilestonesSet = Set_Milestones()
-            'the float in days is what the tasks at risk filter tests against the threshold
+            'CAM % complete less the progress is what the tasks at risk filter tests against the threshold
 540:        For Each oTask In objProject.ActiveProject.Tasks
-550:            If Not oTask Is Nothing Then oTask.SetField(iEmptyNumberFieldID, CStr(Val(oTask.GetField(iFloatFieldID))))
+550:            If Not oTask Is Nothing Then oTask.SetField(iEmptyNumberFieldID, CStr(Val(oTask.GetField(iCAMPercFieldID)) - GetProgress(oTask)))
 560:        Next oTask
 570:    ElseIf iReport = 5 Then
 580:        Call Interfaces()
@@ -984,5 +988,18 @@ Done:
 ErrHandler:
 1060:   btnRun.Enabled = True
 1070:   Call ShowError(Erl, Err.Number & "-" & Err.Description, "btnRun_Click", "frmMain", "")
+1080:   If bMilestonesSet Then Call Restore_Milestones()
+1090:   If bDisplaySet Then Call restoreDisplayAndControls()
     End Sub
+
+    ''' <summary>
+    ''' The task's progress by the profile's progress method: the value of that field, or for "Status
+    ''' Date" the percent of the task's working duration that lies before the status date.
+    ''' </summary>
+    Private Function GetProgress(ByVal oTask As Object) As Double
+        If sProgressType <> "Status Date" Then Return Val(oTask.GetField(objProject.FieldNameToFieldConstant(sProgressType)))
+        If CDate(sStatusDate) <= oTask.Start Then Return 0
+        If CDate(sStatusDate) >= oTask.Finish Then Return 100
+        Return 100 * objProject.DateDifference(oTask.Start, sStatusDate) / objProject.DateDifference(oTask.Start, oTask.Finish)
+    End Function
 End Class

@@ -874,9 +874,10 @@ ErrHandler:
 
     ''' <summary>
     ''' Reloads the profile list on the main form so that profiles created, renamed, deleted or
-    ''' imported here appear there.
+    ''' imported here appear there, and loads the main form again from the current profile.
     ''' </summary>
     Private Sub frmSettings_Closing(sender As Object, e As CancelEventArgs) Handles MyBase.Closing
         LoadProfiles(mainForm)
+        mainForm.Load_FormMain_Settings()
     End Sub
 End Class

@@ -44,7 +44,8 @@ Namespace PowerPoint
     Public Class Shapes
         Inherits List(Of String)
 
-        Public Function AddOLEObject(ByVal FileName As String) As String
+        Public Function AddOLEObject(Optional ByVal Left As Single = 0, Optional ByVal Top As Single = 0, Optional ByVal Width As Single = -1,
+                                     Optional ByVal Height As Single = -1, Optional ByVal ClassName As String = "", Optional ByVal FileName As String = "") As String
             MyBase.Add(FileName)
             Return FileName
         End Function

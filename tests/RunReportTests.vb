@@ -6,9 +6,12 @@ Public Class RunReportTests
     ''' headings, then one row per task), or Nothing when no chart was saved.
     ''' </summary>
     Private Function RunReport(ByVal oDialogs As ModalDialogs, ByVal sReport As String, ByVal sIPT As String, ByVal sLADate As String,
-                               Optional ByVal sTemplate As String = "Standard Columns", Optional ByVal iSortColumn As Integer = 0) As String()
-        SaveSampleProfile()
-        Dim oForm = ShowMain()
+                               Optional ByVal sTemplate As String = "Standard Columns", Optional ByVal iSortColumn As Integer = 0,
+                               Optional ByVal sProgressType As String = "", Optional ByVal oForm As frmMain = Nothing) As String()
+        If oForm Is Nothing Then
+            SaveSampleProfile(sProgressType:=sProgressType)
+            oForm = ShowMain()
+        End If
         Dim oReport = CType(oForm.Controls.Find(sReport, True)(0), RadioButton)
         If oReport.Parent Is oForm.grpSubSlippedAct Then oForm.rbtnSlippedActs.Checked = True
         oReport.Checked = True
@@ -35,10 +38,12 @@ Public Class RunReportTests
     <InlineData("rbtnLookAhead", "MFG", "4/10/2024", "10")>
     <InlineData("rbtnCompActs", "ENG", "1/1/2024", "3")>
     <InlineData("rbtnInterfaces", "TST", "5/10/2024", "7,11")>
-    <InlineData("rbtnTasksAtRisk", "ENG", "", "6,7")>
-    Public Sub RunReport_ChartsTheTasksEachFilterSelects(ByVal sReport As String, ByVal sIPT As String, ByVal sLADate As String, ByVal sExpected As String)
+    <InlineData("rbtnTasksAtRisk", "ENG", "", "4,5")>
+    <InlineData("rbtnTasksAtRisk", "ENG", "", "5", "Status Date")>
+    Public Sub RunReport_ChartsTheTasksEachFilterSelects(ByVal sReport As String, ByVal sIPT As String, ByVal sLADate As String, ByVal sExpected As String,
+                                                         Optional ByVal sProgressType As String = "")
         Using oDialogs As New ModalDialogs
-            Dim sLines = RunReport(oDialogs, sReport, sIPT, sLADate)
+            Dim sLines = RunReport(oDialogs, sReport, sIPT, sLADate, sProgressType:=sProgressType)
             Assert.True(sLines IsNot Nothing, oDialogs.AllText)
             Assert.Equal("ID" & vbTab & "Task Name" & vbTab & "IPT" & vbTab & "Start" & vbTab & "Finish" & vbTab & "Float", sLines(0))
             Assert.Equal(sExpected, RowIDs(sLines))
@@ -46,6 +51,45 @@ Public Class RunReportTests
         End Using
         ' Tasks at Risk constrains the milestones while it runs and puts them back.
         Assert.Equal("As Soon As Possible", Project.ActiveProject.Tasks(7).ConstraintType)
+    End Sub
+
+    <Fact>
+    Public Sub RunReport_InterfacesTwiceInOneSession_ChartsTheSameTasks()
+        Using oDialogs As New ModalDialogs
+            Assert.Equal("7,11", RowIDs(RunReport(oDialogs, "rbtnInterfaces", "MFG", "5/10/2024")))
+            Assert.Equal("7,11", RowIDs(RunReport(oDialogs, "rbtnInterfaces", "MFG", "5/10/2024")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RunReport_FailedSave_ShowsTheErrorAndRestoresTheSchedule()
+        Using oDialogs As New ModalDialogs
+            oDialogs.Answer = "Close"
+            SaveSampleProfile()
+            Directory.Delete(SaveDir)
+            Assert.Null(RunReport(oDialogs, "rbtnTasksAtRisk", "ENG", "", oForm:=ShowMain()))
+            Assert.Contains("lblProcedure=btnRun_Click", oDialogs.AllText)
+        End Using
+        Assert.Equal("As Soon As Possible", Project.ActiveProject.Tasks(7).ConstraintType)
+        Assert.Equal("As Soon As Possible", Project.ActiveProject.Tasks(15).ConstraintType)
+        Assert.True(Project.DisplayAlerts)
+    End Sub
+
+    <Theory>
+    <InlineData("rbtnLookAhead", "MFG", "4/10/2024", "10")>
+    <InlineData("rbtnIncLA", "ENG", "3/22/2024", "4,5,6")>
+    Public Sub FirstSave_RunsFromTheSameMainWindow_WhichReopensOnTheReportType(ByVal sReport As String, ByVal sIPT As String, ByVal sLADate As String, ByVal sExpected As String)
+        Using oDialogs As New ModalDialogs
+            Dim oSettings = ShowSettings()
+            Assert.Equal("Default Profile", oSettings.cbProfile.Text)
+            FillForm(oSettings)
+            oSettings.btnSaveSettings.PerformClick()
+            Assert.True(File.Exists(Path.Combine(SettingsProfile.SettingsDir, "Default Profile.xml")), oDialogs.AllText)
+            Assert.Equal(sExpected, RowIDs(RunReport(oDialogs, sReport, sIPT, sLADate, oForm:=oSettings.mainForm)))
+            Dim oForm = ShowMain()
+            Assert.True(CType(oForm.Controls.Find(sReport, True)(0), RadioButton).Checked)
+            oForm.Close()
+        End Using
     End Sub
 
     <Fact>

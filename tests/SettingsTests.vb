@@ -1,32 +1,6 @@
 Public Class SettingsTests
     Inherits TestBase
 
-    Private Function ShowSettings() As frmSettings
-        Dim oForm As New frmSettings With {.mainForm = ShowMain()}
-        oForm.Show()
-        Return oForm
-    End Function
-
-    Private Shared Sub Choose(ByVal cb As ComboBox, ByVal sText As String)
-        cb.SelectedIndex = cb.FindStringExact(sText)
-    End Sub
-
-    ''' <summary>The sample's field choices, picked in the dialog as a user would.</summary>
-    Private Sub FillForm(ByVal oForm As frmSettings)
-        oForm.txtTemplateLoc.Text = Path.Combine(StubsDir, "Templates")
-        oForm.txtSaveLoc.Text = SaveDir
-        Choose(oForm.cbMSIDFIeld, "Text2 (Milestone ID)")
-        Choose(oForm.cbTargetField, "Date1 (Need Date)")
-        Choose(oForm.cbIPTField, "Text1 (IPT)")
-        Choose(oForm.cbFloatField, "Text3 (Float)")
-        Choose(oForm.cbEmptyTextField, "Text4")
-        Choose(oForm.cbEmptyNumberField, "Number1")
-        Choose(oForm.cbCAMPercField, "Number2 (CAM % Complete)")
-        Choose(oForm.cbProgressType, "% Complete")
-        oForm.txtThresh_Impact.Text = "0"
-        oForm.txtThresh_Risk.Text = "-2"
-    End Sub
-
     <Fact>
     Public Sub CheckAndSaveSettings_SavesTheProfileReadBackByRead()
         Using oDialogs As New ModalDialogs
@@ -55,12 +29,14 @@ Public Class SettingsTests
             oForm.txtSaveLoc.Text = Path.Combine(SaveDir, "missing")
             oForm.cbMSIDFIeld.SelectedIndex = -1
             oForm.txtThresh_Risk.Text = "many"
+            oForm.txtThresh_Impact.Text = ""
             Choose(oForm.cbFloatField, "Text1 (IPT)")
             Assert.False(oForm.CheckAndSaveSettings("Bad"))
             oForm.Close()
             Assert.Contains("-- The save location entered is not valid", oDialogs.AllText)
             Assert.Contains("-- Field identifying the milestone is invalid", oDialogs.AllText)
             Assert.Contains("-- You must enter a threshold for the Tasks at Risk", oDialogs.AllText)
+            Assert.Contains("-- Program milestone impact threshold must be an integer", oDialogs.AllText)
             Assert.Contains("-- The field Text1 is chosen more than once", oDialogs.AllText)
             Assert.DoesNotContain("template location", oDialogs.AllText)
         End Using

@@ -92,15 +92,41 @@ Public MustInherit Class TestBase
     End Function
 
     ''' <summary>The sample's field choices, saved as the default profile.</summary>
-    Protected Function SaveSampleProfile(Optional ByVal sName As String = "Default Profile") As SettingsProfile
+    Protected Function SaveSampleProfile(Optional ByVal sName As String = "Default Profile", Optional ByVal sProgressType As String = "") As SettingsProfile
         Directory.CreateDirectory(SettingsProfile.SettingsDir)
         Dim oProfile As New SettingsProfile With {.ProfileName = sName, .TemplateLoc = Path.Combine(StubsDir, "Templates"), .SaveLoc = SaveDir,
             .IPTField = Field("Text1"), .MSIDField = Field("Text2"), .TargetField = Field("Date1"), .FloatField = Field("Text3"),
             .EmptyTextField = Field("Text4"), .EmptyNumberField = Field("Number1"), .CamPercField = Field("Number2"),
-            .ProgressType = Field("% Complete"), .Threshold = "0", .TARThresh = "2"}
+            .ProgressType = If(sProgressType = "", Field("% Complete"), sProgressType), .Threshold = "0", .TARThresh = "2"}
         oProfile.Save()
         Return oProfile
     End Function
+
+    Protected Function ShowSettings() As frmSettings
+        Dim oForm As New frmSettings With {.mainForm = ShowMain()}
+        oForm.Show()
+        Return oForm
+    End Function
+
+    Protected Shared Sub Choose(ByVal cb As ComboBox, ByVal sText As String)
+        cb.SelectedIndex = cb.FindStringExact(sText)
+    End Sub
+
+    ''' <summary>The sample's field choices, picked in the dialog as a user would.</summary>
+    Protected Sub FillForm(ByVal oForm As frmSettings)
+        oForm.txtTemplateLoc.Text = Path.Combine(StubsDir, "Templates")
+        oForm.txtSaveLoc.Text = SaveDir
+        Choose(oForm.cbMSIDFIeld, "Text2 (Milestone ID)")
+        Choose(oForm.cbTargetField, "Date1 (Need Date)")
+        Choose(oForm.cbIPTField, "Text1 (IPT)")
+        Choose(oForm.cbFloatField, "Text3 (Float)")
+        Choose(oForm.cbEmptyTextField, "Text4")
+        Choose(oForm.cbEmptyNumberField, "Number1")
+        Choose(oForm.cbCAMPercField, "Number2 (CAM % Complete)")
+        Choose(oForm.cbProgressType, "% Complete")
+        oForm.txtThresh_Impact.Text = "0"
+        oForm.txtThresh_Risk.Text = "-2"
+    End Sub
 
     Protected Function ShowMain() As frmMain
         Dim oForm As New frmMain
