@@ -16,7 +16,7 @@ Module Main
         'Calls:   StatBar
         'Effects: Period variance file is closed
         '         Alerts on
-        '         Screen updating off
+        '         Screen updating on
         '         Calculation - Restore from iCalculationMode
         '         SpaceBeforeTimeLabels - Restore from bOptSpaceBeforeTimeLabel
         'Written: January 18, 1996
@@ -33,7 +33,7 @@ Module Main
 
 80:     objProject.DisplayAlerts = True
 
-90:     objProject.ScreenUpdating = False
+90:     objProject.ScreenUpdating = True
 100:    StatBar("")
 110:    objProject.Calculation = iCalculationMode
 

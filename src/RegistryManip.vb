@@ -39,6 +39,7 @@ Module RegistryManip
         If regKey IsNot Nothing Then
             'If Key Exists
             sValueFound = CStr(regKey.GetValue(sSettingName))
+            regKey.Close()
 
             ' A stored empty string is treated like a missing value and returns sNotFound.
             If sValueFound = "" Then  'If not setting with that name

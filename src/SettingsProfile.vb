@@ -32,6 +32,8 @@ Public Class SettingsProfile
     Public Property CurrProfKey As String
 #End Region
 #Region "Default Options"
+    ' Declared first so that it is written, and read back, before the template it picks a slot for.
+    <XmlElement("OptRptType")> Public Property OptRptType As Integer
     <XmlElement("LastUsedTemplate")>
     Public Property LastUsedTemplate As String
         Get
@@ -62,7 +64,6 @@ Public Class SettingsProfile
     <XmlElement("TARThresh")> Public Property TARThresh As String
     <XmlElement("ProgressType")> Public Property ProgressType As String
     <XmlElement("LADate")> Public Property LADate As String
-    <XmlElement("OptRptType")> Public Property OptRptType As Integer
     <XmlElement("OptSA")> Public Property OptSA As Integer
 
 #End Region
@@ -155,11 +156,11 @@ Public Class SettingsProfile
         End If
 
         Dim deserializer = New XmlSerializer(GetType(SettingsProfile))
-        Dim reader As TextReader = New StreamReader(ProfileFilePath)
+        Using reader As TextReader = New StreamReader(ProfileFilePath)
 
-        Read = DirectCast(deserializer.Deserialize(reader), SettingsProfile)
+            Read = DirectCast(deserializer.Deserialize(reader), SettingsProfile)
 
-        reader.Close()
+        End Using
 
     End Function
 
@@ -215,10 +216,12 @@ Public Class SettingsProfile
 
         ' The profile subkey is created here only when the base path is missing. SaveRegSetting
         ' creates it anyway when needed.
-        If Registry.CurrentUser.OpenSubKey(REGISTRY_TR_BASEPATH) Is Nothing Then
+        Dim oBaseKey As RegistryKey = Registry.CurrentUser.OpenSubKey(REGISTRY_TR_BASEPATH)
+        If oBaseKey Is Nothing Then
             'Subkey doesn't exist; create a new one
-            Registry.CurrentUser.CreateSubKey("Software\OBTEREL").CreateSubKey("TaskReview2024") _
-                .CreateSubKey(Me.ProfileName)
+            Registry.CurrentUser.CreateSubKey(REGISTRY_TR_BASEPATH & Me.ProfileName).Close()
+        Else
+            oBaseKey.Close()
         End If
 
         'Start saving settings to registry  

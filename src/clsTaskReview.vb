@@ -4,8 +4,8 @@ Public Class clsTaskReview
     Public AppInstance
 #End Region
     ''' <summary>
-    ''' Attaches to the running Project if needed, and releases that COM reference once the modal
-    ''' splash closes.
+    ''' Attaches to the running Project if needed, and disposes the modal splash and releases that
+    ''' COM reference once it closes, or throws.
     ''' </summary>
     Public Sub Show()
 
@@ -14,11 +14,15 @@ Public Class clsTaskReview
         If objProject Is Nothing Then
             objProject = System.Runtime.InteropServices.Marshal.GetActiveObject("MSProject.Application")
         End If
-        Splash.ShowDialog()
-        If Not objProject Is Nothing Then
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(objProject)
-            objProject = Nothing
-        End If
+        Try
+            Splash.ShowDialog()
+        Finally
+            Splash.Dispose()
+            If Not objProject Is Nothing Then
+                System.Runtime.InteropServices.Marshal.ReleaseComObject(objProject)
+                objProject = Nothing
+            End If
+        End Try
     End Sub
 
 End Class

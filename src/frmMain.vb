@@ -390,10 +390,9 @@ ErrHandler:
                     sMilesVersion = sKey.ToLower
             End Select
         Next
-        ' A ProgID with none of the listed extensions counts as not installed, and the caller
-        ' reports it as too old.
+        ' A ProgID with none of the listed extensions counts as installed but too old, and the
+        ' caller reports it so.
         If isMilesProInstalled And sMilesVersion = "NA" Then
-            isMilesProInstalled = False
             sMilesVersion = "TOO OLD"
         End If
     End Function
@@ -731,6 +730,8 @@ ErrHandler:
 
         grpSubSlippedAct.Enabled = rbtnSlippedActs.Checked
         rbtnReport = CType(grpSubSlippedAct.Controls("rbtnStatDate"), RadioButton)
+        ' Already checked, it fires no change of its own, so its report type is saved here.
+        If rbtnSlippedActs.Checked And rbtnReport.Checked Then SetReportType(CInt(rbtnReport.Tag))
         rbtnReport.Checked = True
 
     End Sub

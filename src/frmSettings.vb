@@ -47,6 +47,10 @@ Partial Public Class frmSettings
     ''' Raised while code fills the field lists so the fill is not counted as a user edit.
     ''' </summary>
     Private bIgnoreCbChange As Boolean = False
+    ''' <summary>
+    ''' The profile the form shows: the one a profile switch leaves, even a new one not saved yet.
+    ''' </summary>
+    Private sShownProfile As String
 #End Region
 
 #Region "Form Operation Subs and Functions"
@@ -142,6 +146,12 @@ Partial Public Class frmSettings
 80:     Else
 90:         USettings.ProfileName = sProfileName
 100:    End If
+        ' Starts from the saved profile, if there is one, so that the report type, look-ahead date
+        ' and export folder that the main window and Export keep in it are not lost. A file just
+        ' renamed still holds its old name inside.
+        Dim sSaveName As String = USettings.ProfileName
+        USettings = If(SettingsProfile.Read(sSaveName), USettings)
+        USettings.ProfileName = sSaveName
 
         'First we will validate all of the settings and record any messages along the way.
 
@@ -305,6 +315,7 @@ ErrHandler:
     Private Sub Load_Form_Settings()
         Dim profile As SettingsProfile = SettingsProfile.Read(SettingsProfile.LastUsedProfile)
 
+        sShownProfile = SettingsProfile.LastUsedProfile
         bIgnoreCbChange = True
         bIgnoreTextChange = True
         bSettingProfile = True
@@ -333,8 +344,10 @@ ErrHandler:
             sCAMPercField = SafeFieldConstToFieldName(objProject, profile.CamPercField)
             sFloatField = SafeFieldConstToFieldName(objProject, profile.FloatField)
 
-            If sProgressType <> "Status Date" Then
+            If profile.ProgressType <> "Status Date" Then
                 sProgressType = SafeFieldConstToFieldName(objProject, profile.ProgressType)
+            Else
+                sProgressType = profile.ProgressType
             End If
 
             'post Settings Profile update
@@ -474,6 +487,7 @@ ErrHandler:
 300:        bSettingProfile = True
 310:        cbProfile.Items.Add(sRes)
 320:        cbProfile.SelectedIndex = cbProfile.Items.Count - 1
+            sShownProfile = sRes
 330:        bSettingProfile = False
 340:    Catch ex As Exception
 350:        ShowError(Erl, Err.Number & "-" & Err.Description, "CreateNewProfile", "frmSettings", "")
@@ -510,8 +524,8 @@ ErrHandler:
 
     ''' <summary>
     ''' The Default Profile is blocked by name. The file is renamed first, and the current form
-    ''' values are then saved under the new name. An IOException from the rename is treated as a
-    ''' name already in use.
+    ''' values are then saved under the new name; if they fail the checks, the file gets its old
+    ''' name back. An IOException from the rename is treated as a name already in use.
     ''' </summary>
     Private Sub RenameProfile()
 10:     Dim sMsg As String = ""
@@ -567,6 +581,8 @@ ErrHandler:
 390:                .Items.Add(sRes)
 400:                .SelectedIndex = .Items.Count - 1
 410:            End With
+            Else
+                My.Computer.FileSystem.RenameFile(Path.Combine(SettingsProfile.SettingsDir, targetFileName), sourceFileName)
             End If
 420:    Catch ex As Exception
 430:        ShowError(Erl, Err.Number & "-" & Err.Description, "RenameProfile", "frmSettings", "")
@@ -619,6 +635,8 @@ ErrHandler:
             bSettingProfile = True
 300:        cbProfile.Items.Remove(ProfileToDelete)
             bSettingProfile = False
+            ' Edits to the deleted profile are dropped with it, so the switch below asks nothing.
+            bHasChanged = False
 310:        cbProfile.SelectedIndex = cbProfile.FindString("Default Profile")
 320:    Catch ex As Exception
 330:        ShowError(Erl, Err.Number & "-" & Err.Description, sSUB, "frmSettings", "")
@@ -689,6 +707,7 @@ ErrHandler:
 350:                tempProfile = Nothing
 360:                NewSettingsProfile = Nothing
 370:            Next
+                RegFolder.Close()
 380:        Next
 
 390:        LoadProfiles(Me)
@@ -767,10 +786,16 @@ ErrHandler:
         If bSettingProfile Then Exit Sub
 
         If bHasChanged Then
-            If MsgBox("The settings for the current profile have been modified. Would you like to save the changes?", MsgBoxStyle.YesNoCancel, sApp) = MsgBoxResult.Yes Then
-                ' The save uses the LastUsedProfile name, which is the profile being left, because
-                ' the new selection is written to the registry only further down.
-                CheckAndSaveSettings(SettingsProfile.LastUsedProfile)
+            Dim iAnswer As MsgBoxResult = MsgBox("The settings for the current profile have been modified. Would you like to save the changes?", MsgBoxStyle.YesNoCancel, sApp)
+            If iAnswer = MsgBoxResult.Yes Then
+                ' The save uses the name of the profile being left, the one the form showed.
+                CheckAndSaveSettings(sShownProfile)
+            ElseIf iAnswer = MsgBoxResult.Cancel Then
+                ' Cancel stays on the profile being left, with its edits.
+                bSettingProfile = True
+                cbProfile.SelectedItem = sShownProfile
+                bSettingProfile = False
+                Exit Sub
             End If
         End If
 

@@ -21,6 +21,7 @@ Public Class ProfileTests
         Assert.Equal(SaveDir, oRead.SaveLoc)
         Assert.Equal("3/22/2024", oRead.LADate)
         Assert.Equal(3, oRead.OptRptType)
+        Assert.Equal("Standard Columns", oRead.LastUsedTemplate)
         oRead.RetrieveReportOptions()
         Assert.Equal("Standard Columns", oRead.LastUsedTemplate)
         Assert.Equal("", oRead.LastUsedTemplates(4))

@@ -49,6 +49,7 @@ Public Class RunReportTests
             Assert.Equal(sExpected, RowIDs(sLines))
             Assert.Contains("The chart was saved as", oDialogs.AllText)
         End Using
+        Assert.True(Project.ScreenUpdating)
         ' Tasks at Risk constrains the milestones while it runs and puts them back.
         Assert.Equal("As Soon As Possible", Project.ActiveProject.Tasks(7).ConstraintType)
     End Sub

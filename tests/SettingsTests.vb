@@ -3,6 +3,10 @@ Public Class SettingsTests
 
     <Fact>
     Public Sub CheckAndSaveSettings_SavesTheProfileReadBackByRead()
+        Dim oSaved = SaveSampleProfile("Saved")
+        oSaved.OptRptType = 3
+        oSaved.LADate = "4/10/2024"
+        oSaved.Save()
         Using oDialogs As New ModalDialogs
             Dim oForm = ShowSettings()
             Assert.Equal("Profile Saved to Schedule: Default Profile", oForm.lblLastSavedProfile.Text)
@@ -19,6 +23,8 @@ Public Class SettingsTests
         Assert.Equal(Field("% Complete"), oRead.ProgressType)
         Assert.Equal("-2", oRead.TARThresh)
         Assert.Equal(SaveDir, oRead.SaveLoc)
+        Assert.Equal(3, oRead.OptRptType)
+        Assert.Equal("4/10/2024", oRead.LADate)
     End Sub
 
     <Fact>
@@ -71,6 +77,55 @@ Public Class SettingsTests
         Assert.Equal(3, oRead.SortFields(2, 1))
         Assert.Equal(2, oRead.SortTypes(2, 1))
     End Sub
+    <Fact>
+    Public Sub SwitchProfile_LoadsItsProgressType_SavesEditsUnderTheProfileLeft_CancelStays()
+        SaveSampleProfile()
+        SaveSampleProfile("Status", "Status Date")
+        Using oDialogs As New ModalDialogs
+            Dim oForm = ShowSettings()
+            Choose(oForm.cbProfile, "Default Profile")
+            Assert.Equal("% Complete", oForm.cbProgressType.Text)
+            Choose(oForm.cbProfile, "Status")
+            Assert.Equal("Status Date", oForm.cbProgressType.Text)
+
+            oDialogs.InputText = "Fresh"
+            oForm.CreateNewProfileToolStripMenuItem.PerformClick()
+            oDialogs.InputText = Nothing
+            FillForm(oForm)
+            oDialogs.Answer = "Yes"
+            Choose(oForm.cbProfile, "Default Profile")
+            Assert.Equal("-2", SettingsProfile.Read("Fresh")?.TARThresh)
+            Assert.Equal("Status Date", SettingsProfile.Read("Status").ProgressType)
+
+            oForm.txtThresh_Risk.Text = "9"
+            oDialogs.Answer = "Cancel"
+            Choose(oForm.cbProfile, "Status")
+            Assert.Equal("Default Profile", oForm.cbProfile.Text)
+            Assert.Equal("9", oForm.txtThresh_Risk.Text)
+            oForm.Close()
+        End Using
+        Assert.Equal("Default Profile", SettingsProfile.LastUsedProfile)
+    End Sub
+
+    <Fact>
+    Public Sub RenameProfile_KeepsTheOldNameUntilTheSettingsPassTheChecks()
+        SaveSampleProfile("Second")
+        Using oDialogs As New ModalDialogs
+            oDialogs.InputText = "Renamed"
+            Dim oForm = ShowSettings()
+            oForm.txtThresh_Risk.Text = "many"
+            oForm.RenameToolStripMenuItem.PerformClick()
+            Assert.Contains("-- You must enter a threshold for the Tasks at Risk", oDialogs.AllText)
+            Assert.NotNull(SettingsProfile.Read("Second"))
+            oForm.txtThresh_Risk.Text = "3"
+            oForm.RenameToolStripMenuItem.PerformClick()
+            Assert.Equal("Renamed", oForm.cbProfile.Text)
+            oForm.Close()
+        End Using
+        Assert.Null(SettingsProfile.Read("Second"))
+        Assert.Equal("3", SettingsProfile.Read("Renamed").TARThresh)
+    End Sub
+
     <Fact>
     Public Sub DeleteProfile_RemovesTheSelectedEntryAndSelectsDefault()
         SaveSampleProfile()
