@@ -313,9 +313,9 @@ ErrHandler:
     ''' marks the profile as changed nor triggers a profile switch when cbProfile.Text is assigned.
     ''' </summary>
     Private Sub Load_Form_Settings()
-        Dim profile As SettingsProfile = SettingsProfile.Read(SettingsProfile.LastUsedProfile)
-
         sShownProfile = SettingsProfile.LastUsedProfile
+        Dim profile As SettingsProfile = SettingsProfile.Read(sShownProfile)
+
         bIgnoreCbChange = True
         bIgnoreTextChange = True
         bSettingProfile = True
