@@ -174,10 +174,7 @@ Public Class ProfileData
     Public Property ProfileName() As String
 
         Get
-            Dim s As String
-
-            s = mvarProfileName
-            ProfileName = s
+            ProfileName = mvarProfileName
         End Get
 
         Set(ByVal Value As String)
@@ -202,10 +199,7 @@ Public Class ProfileData
     Public Property SortFieldList() As String
 
         Get
-            Dim s As String
-
-            s = mvarSortFieldList(optRptType)
-            SortFieldList = s
+            SortFieldList = mvarSortFieldList(optRptType)
         End Get
 
         Set(ByVal Value As String)
@@ -216,10 +210,7 @@ Public Class ProfileData
     Public Property cbProgressType() As String
 
         Get
-            Dim s As String
-
-            s = mvarcbProgressType
-            cbProgressType = s
+            cbProgressType = mvarcbProgressType
         End Get
 
         Set(ByVal Value As String)
@@ -235,9 +226,7 @@ Public Class ProfileData
     Public Property cbSortOrder() As Integer
 
         Get
-            Dim s As Integer
-            s = mvarcbsortOrder(optRptType)
-            cbSortOrder = s
+            cbSortOrder = mvarcbsortOrder(optRptType)
         End Get
 
         Set(ByVal Value As Integer)
@@ -250,10 +239,7 @@ Public Class ProfileData
     Default Public Property cbSortType(ByVal CurrentSortOpt As Integer) As Integer
 
         Get
-            Dim s As Integer
-
-            s = mvarcbSortType(optRptType, CurrentSortOpt)
-            cbSortType = s
+            cbSortType = mvarcbSortType(optRptType, CurrentSortOpt)
         End Get
 
         Set(ByVal Value As Integer)
@@ -263,11 +249,7 @@ Public Class ProfileData
     Public Property cbTemplate() As String
 
         Get
-            Dim s As String
-
-            s = mvarcbTemplate(optRptType)
-
-            cbTemplate = s
+            cbTemplate = mvarcbTemplate(optRptType)
         End Get
 
         Set(ByVal Value As String)
@@ -277,10 +259,7 @@ Public Class ProfileData
     Public Property cbSortField(ByVal CurrentSortOpt As Integer) As Integer
 
         Get
-            Dim s As Integer
-
-            s = mvarcbSortfield(optRptType, CurrentSortOpt)
-            cbSortField = s
+            cbSortField = mvarcbSortfield(optRptType, CurrentSortOpt)
         End Get
 
         Set(ByVal Value As Integer)
@@ -290,10 +269,7 @@ Public Class ProfileData
     Public Property optSA() As Integer
 
         Get
-            Dim s As Integer
-
-            s = mvaroptSA
-            optSA = s
+            optSA = mvaroptSA
         End Get
 
         Set(ByVal Value As Integer)
@@ -303,14 +279,11 @@ Public Class ProfileData
     Public Property optRptType() As Integer
 
         Get
-            Dim s As Integer
-
             ' A stored -1 is turned into 0 and kept that way on the first read.
             If mvaroptRptType = -1 Then
                 mvaroptRptType = 0
             End If
-            s = mvaroptRptType
-            optRptType = s
+            optRptType = mvaroptRptType
         End Get
 
         Set(ByVal Value As Integer)
@@ -320,10 +293,7 @@ Public Class ProfileData
     Public Property txtLADate() As String
 
         Get
-            Dim s As String
-
-            s = mvarfldLADate
-            txtLADate = s
+            txtLADate = mvarfldLADate
         End Get
 
         Set(ByVal Value As String)
@@ -334,12 +304,9 @@ Public Class ProfileData
     Public Property txtThresh_Risk() As Integer
 
         Get
-            Dim s As Integer
-
             ' The stored text is converted to Integer, so non-numeric text throws
             ' InvalidCastException.
-            s = mvarfldTARThresh
-            txtThresh_Risk = s
+            txtThresh_Risk = mvarfldTARThresh
         End Get
 
         Set(ByVal Value As Integer)
@@ -354,10 +321,7 @@ Public Class ProfileData
     Public Property cbCAMPercField() As String
 
         Get
-            Dim s As String
-
-            s = mvarcbCamPercField
-            cbCAMPercField = s
+            cbCAMPercField = mvarcbCamPercField
         End Get
 
         Set(ByVal Value As String)
@@ -370,10 +334,7 @@ Public Class ProfileData
     Public Property txtThresh_Impact() As Integer
 
         Get
-            Dim s As Integer
-
-            s = mvartxtThreshold
-            txtThresh_Impact = s
+            txtThresh_Impact = mvartxtThreshold
         End Get
 
         Set(ByVal Value As Integer)
@@ -386,10 +347,7 @@ Public Class ProfileData
     Public Property cbEmptyNumberField() As String
 
         Get
-            Dim s As String
-
-            s = mvarcbEmptyNumberField
-            cbEmptyNumberField = s
+            cbEmptyNumberField = mvarcbEmptyNumberField
         End Get
 
         Set(ByVal Value As String)
@@ -402,10 +360,7 @@ Public Class ProfileData
     Public Property cbEmptyTextField() As String
 
         Get
-            Dim s As String
-
-            s = mvarcbEmptyTextField
-            cbEmptyTextField = s
+            cbEmptyTextField = mvarcbEmptyTextField
         End Get
 
         Set(ByVal Value As String)
@@ -418,10 +373,7 @@ Public Class ProfileData
     Public Property cbFloatField() As String
 
         Get
-            Dim s As String
-
-            s = mvarcbFloatField
-            cbFloatField = s
+            cbFloatField = mvarcbFloatField
         End Get
 
         Set(ByVal Value As String)
@@ -434,10 +386,7 @@ Public Class ProfileData
     Public Property cbIPTField() As String
 
         Get
-            Dim s As String
-
-            s = mvarcbIPTField
-            cbIPTField = s
+            cbIPTField = mvarcbIPTField
         End Get
 
         Set(ByVal Value As String)
@@ -450,10 +399,7 @@ Public Class ProfileData
     Public Property cbTargetField() As String
 
         Get
-            Dim s As String
-
-            s = mvarcbTargetField
-            cbTargetField = s
+            cbTargetField = mvarcbTargetField
         End Get
 
         Set(ByVal Value As String)
@@ -466,10 +412,7 @@ Public Class ProfileData
     Public Property cbMSIDField() As String
 
         Get
-            Dim s As String
-
-            s = mvarcbMSIDField
-            cbMSIDField = s
+            cbMSIDField = mvarcbMSIDField
         End Get
 
         Set(ByVal Value As String)
@@ -483,10 +426,7 @@ Public Class ProfileData
     Public Property txtSaveLoc() As String
 
         Get
-            Dim s As String
-
-            s = mvartxtSVLoc
-            txtSaveLoc = s
+            txtSaveLoc = mvartxtSVLoc
         End Get
 
         Set(ByVal Value As String)
@@ -506,10 +446,7 @@ Public Class ProfileData
     Public Property txtTemplateLoc() As String
 
         Get
-            Dim s As String
-
-            s = mvartxtTemplateLoc
-            txtTemplateLoc = s
+            txtTemplateLoc = mvartxtTemplateLoc
         End Get
 
         Set(ByVal Value As String)
@@ -531,9 +468,7 @@ Public Class ProfileData
     Public Property txtLookIn() As String
 
         Get
-            Dim s As String
-            s = mvarfldLookIn
-            txtLookIn = s
+            txtLookIn = mvarfldLookIn
         End Get
 
         Set(ByVal Value As String)
@@ -543,9 +478,7 @@ Public Class ProfileData
     Public Property chkSubDir() As Boolean
 
         Get
-            Dim s As Boolean
-            s = mvarchkSubDir
-            chkSubDir = s
+            chkSubDir = mvarchkSubDir
         End Get
 
         Set(ByVal Value As Boolean)

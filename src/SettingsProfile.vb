@@ -13,10 +13,7 @@ Public Class SettingsProfile
     ''' </summary>
     Public Shared ReadOnly Property LastUsedProfile As String
         Get
-            ' Comes from not having specified anything
-            Dim settingKey = RegistryManip.GetRegSetting(REGISTRY_TR_BASEPATH, "Options", "DefaultProfile", "Default Profile")
-
-            Return settingKey
+            Return RegistryManip.GetRegSetting(REGISTRY_TR_BASEPATH, "Options", "DefaultProfile", "Default Profile")
         End Get
     End Property
     Public Shared ReadOnly Property SettingsDir As String
@@ -78,7 +75,7 @@ Public Class SettingsProfile
     <XmlElement("SortField")>
     Default Public Property SortField(CurrentSortOpt As Integer) As Integer
         Get
-            Return CInt(SortFields(OptRptType, CurrentSortOpt))
+            Return SortFields(OptRptType, CurrentSortOpt)
         End Get
         Set(value As Integer)
             SortFields(OptRptType, CurrentSortOpt) = value
@@ -90,7 +87,7 @@ Public Class SettingsProfile
     Public Property SortTypes As Integer(,) = New Integer(6, 3) {}
     Public Property SortType(CurrentSortOpt As Integer) As Integer
         Get
-            Return CInt(SortTypes(OptRptType, CurrentSortOpt))
+            Return SortTypes(OptRptType, CurrentSortOpt)
         End Get
         Set(value As Integer)
             SortTypes(OptRptType, CurrentSortOpt) = value
@@ -115,7 +112,7 @@ Public Class SettingsProfile
     <XmlElement("SortFieldList")>
     Public Property SortFieldList As String
         Get
-            Return CStr(SortFieldLists(OptRptType))
+            Return SortFieldLists(OptRptType)
         End Get
         Set(value As String)
             SortFieldLists(OptRptType) = value

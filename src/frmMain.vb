@@ -52,7 +52,7 @@ Partial Public Class frmMain
 60:         sMsg = "You must select a template file to use for the report"
             Call ShowMessage(sMsg)
 70:     Else
-80:         sMilesTemplate = (settings.TemplateLoc & "\" & CStr(cbTemplate.Text) & ".MTP")
+80:         sMilesTemplate = settings.TemplateLoc & "\" & cbTemplate.Text & ".MTP"
 90:         sReportName = cbTemplate.Text
 
 100:        If Not IO.File.Exists(sMilesTemplate) Then
@@ -273,7 +273,7 @@ ErrHandler:
 
 130:    Call Load_FormMain_Settings()
 
-140:    DownloadUpdateToolStripMenuItem.Enabled = If(sUpdatePage <> "", True, False)
+140:    DownloadUpdateToolStripMenuItem.Enabled = sUpdatePage <> ""
 
 150:    Refresh()
 
