@@ -51,7 +51,7 @@ Public Class ProfileData
         MyBase.new()
         Dim sDefaultProfile As String
 
-        sDefaultProfile = GetRegSetting("Software\OBTEREL\TaskReview2024\", "Options", "DefaultProfile", "")
+        sDefaultProfile = GetRegSetting(SettingsProfile.REGISTRY_TR_BASEPATH, "Options", "DefaultProfile", "")
         If sDefaultProfile = "" Then
             ProfileName = "Default Profile"
         Else
@@ -66,7 +66,7 @@ Public Class ProfileData
 
         Dim sDefaultProfile As String
 
-        sDefaultProfile = GetRegSetting("Software\OBTEREL\TaskReview2024\", "Options", "DefaultProfile", "")
+        sDefaultProfile = GetRegSetting(SettingsProfile.REGISTRY_TR_BASEPATH, "Options", "DefaultProfile", "")
         If sDefaultProfile = "" Then
             ProfileName = "Default Profile"
         Else
@@ -79,7 +79,7 @@ Public Class ProfileData
     ''' optSA 0 passes with any text, and type 2 always passes.
     ''' </summary>
     Public Function LADateIsValid() As Boolean
-        If (optRptType = 2) Or (optRptType = 0 And optSA <> 1) Then
+        If (optRptType = ReportType.MilestoneRpt) Or (optRptType = ReportType.LineRpt And optSA <> BaselineSA.LastViewed) Then
             LADateIsValid = True
         Else
             LADateIsValid = IsDate(txtLADate)
@@ -91,7 +91,7 @@ Public Class ProfileData
     ''' </summary>
     Public Sub MakeDefault()
 
-        SaveRegSetting("Software\OBTEREL\TaskReview2024\", "Options", "DefaultProfile", ProfileName)
+        SaveRegSetting(SettingsProfile.REGISTRY_TR_BASEPATH, "Options", "DefaultProfile", ProfileName)
 
     End Sub
 

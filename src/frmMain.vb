@@ -243,7 +243,7 @@ ErrHandler:
         If Not Directory.Exists(SettingsProfile.SettingsDir) Then Directory.CreateDirectory(SettingsProfile.SettingsDir)
 
         'create user's registry key values
-        If Registry.CurrentUser.OpenSubKey("Software\OBTEREL\TaskReview2024\") Is Nothing Then Registry.CurrentUser.CreateSubKey("Software\OBTEREL").CreateSubKey("TaskReview2024").CreateSubKey("Options")
+        If Registry.CurrentUser.OpenSubKey(SettingsProfile.REGISTRY_TR_BASEPATH) Is Nothing Then Registry.CurrentUser.CreateSubKey("Software\OBTEREL").CreateSubKey("TaskReview2024").CreateSubKey("Options")
     End Sub
 
 
@@ -307,14 +307,14 @@ ErrHandler:
 80:     bFromLoad = True
 
         'make sure there is a 0 - 10, 10 - 20, 20 - 30, 30+ registry entries
-90:     If RegistryManip.GetRegSetting("Software\OBTEREL\TaskReview2024\", "Options", "0to10MonthBuffer", "") = "" _
-            Then RegistryManip.SaveRegSetting("Software\OBTEREL\TaskReview2024\", "Options", "0to10MonthBuffer", 2)
-100:    If RegistryManip.GetRegSetting("Software\OBTEREL\TaskReview2024\", "Options", "10to20MonthBuffer", "") = "" _
-            Then RegistryManip.SaveRegSetting("Software\OBTEREL\TaskReview2024\", "Options", "10to20MonthBuffer", 4)
-110:    If RegistryManip.GetRegSetting("Software\OBTEREL\TaskReview2024\", "Options", "20to30MonthBuffer", "") = "" _
-            Then RegistryManip.SaveRegSetting("Software\OBTEREL\TaskReview2024\", "Options", "20to30MonthBuffer", 6)
-120:    If RegistryManip.GetRegSetting("Software\OBTEREL\TaskReview2024\", "Options", "30plusMonthBuffer", "") = "" _
-            Then RegistryManip.SaveRegSetting("Software\OBTEREL\TaskReview2024\", "Options", "30plusMonthBuffer", 7)
+90:     If RegistryManip.GetRegSetting(SettingsProfile.REGISTRY_TR_BASEPATH, "Options", "0to10MonthBuffer", "") = "" _
+            Then RegistryManip.SaveRegSetting(SettingsProfile.REGISTRY_TR_BASEPATH, "Options", "0to10MonthBuffer", 2)
+100:    If RegistryManip.GetRegSetting(SettingsProfile.REGISTRY_TR_BASEPATH, "Options", "10to20MonthBuffer", "") = "" _
+            Then RegistryManip.SaveRegSetting(SettingsProfile.REGISTRY_TR_BASEPATH, "Options", "10to20MonthBuffer", 4)
+110:    If RegistryManip.GetRegSetting(SettingsProfile.REGISTRY_TR_BASEPATH, "Options", "20to30MonthBuffer", "") = "" _
+            Then RegistryManip.SaveRegSetting(SettingsProfile.REGISTRY_TR_BASEPATH, "Options", "20to30MonthBuffer", 6)
+120:    If RegistryManip.GetRegSetting(SettingsProfile.REGISTRY_TR_BASEPATH, "Options", "30plusMonthBuffer", "") = "" _
+            Then RegistryManip.SaveRegSetting(SettingsProfile.REGISTRY_TR_BASEPATH, "Options", "30plusMonthBuffer", 7)
 
 130:    sLADate = settings.LADate
 140:    If IsDate(sLADate) Then
@@ -712,7 +712,7 @@ ErrHandler:
 
         If Not (bSettingProfile) Then
 
-            RegistryManip.SaveRegSetting("Software\OBTEREL\TaskReview2024\",
+            RegistryManip.SaveRegSetting(SettingsProfile.REGISTRY_TR_BASEPATH,
                                          "Options", "DefaultProfile", cbProfile.Text)
             Call Load_FormMain_Settings()
             UpdateDateControlText()

@@ -712,7 +712,7 @@ ErrHandler:
 
 390:        LoadProfiles(Me)
 
-400:        RegistryManip.SaveRegSetting("Software\OBTEREL\TaskReview2024\", "Options", "DefaultProfile", "Default Profile")
+400:        RegistryManip.SaveRegSetting(SettingsProfile.REGISTRY_TR_BASEPATH, "Options", "DefaultProfile", "Default Profile")
 
 410:        Load_Form_Settings()
 
@@ -804,7 +804,7 @@ ErrHandler:
         bHasChanged = False ' switching profile now. current profile is saved and irrelevant to newly selected profile
         ' Written before Load_Form_Settings runs, which loads SettingsProfile.LastUsedProfile
         ' rather than the combo text.
-        RegistryManip.SaveRegSetting("Software\OBTEREL\TaskReview2024\", "Options", "DefaultProfile", cbProfile.Items(cbProfile.SelectedIndex))
+        RegistryManip.SaveRegSetting(SettingsProfile.REGISTRY_TR_BASEPATH, "Options", "DefaultProfile", cbProfile.Items(cbProfile.SelectedIndex))
 
         Load_Form_Settings()
     End Sub
