@@ -22,7 +22,7 @@ Module Main
         'Written: January 18, 1996
         'Updated: September 29, 2016 - Remove deprecated code & Check MSOProject deprecated code
         '******************************************************************
-10:     On Error GoTo Error_Renamed
+10:     On Error GoTo ErrHandler
 20:
 30:
 40:     If sPeriodVarianceFile <> "" Then
@@ -43,7 +43,7 @@ Module Main
 140:    Exit Function
 
 ' Erl reports the numeric label of the failing statement, so the labels must stay on the lines.
-Error_Renamed:
+ErrHandler:
 150:    Call ShowError(CStr(Erl), CStr(Err.Number) + "-" + Err.Description, "restoreDisplayAndControls", "Main", "")
     End Function
 
@@ -67,7 +67,7 @@ Error_Renamed:
         'Written: August 30, 1995
         'Updated: September 29, 2016 - Remove deprecated code & Check MSOProject deprecated code
         '******************************************************************
-10:     On Error GoTo Error_Renamed
+10:     On Error GoTo ErrHandler
 
 20:     setDisplayAndSetControls = False
 
@@ -100,7 +100,7 @@ Error_Renamed:
 
 ' The return value stays False, as set at label 20. The saved settings may be only partly
 ' captured.
-Error_Renamed:
+ErrHandler:
 150:    Call ShowError(CStr(Erl), CStr(Err.Number) + "-" + Err.Description, "setDisplayAndSetControls", "Main", "")
     End Function
 
@@ -160,7 +160,7 @@ Error_Renamed:
         'Written: January 18, 1996
         'Updated: September 29, 2016 - Remove deprecated code & Check MSOProject deprecated code
         '******************************************************************
-10:     On Error GoTo Error_Renamed
+10:     On Error GoTo ErrHandler
 
 20:     Set_Milestones = False
 
@@ -238,7 +238,7 @@ Error_Renamed:
 
 ' Returns False. Constraints already changed stay changed, and their originals remain in
 ' vMilestones for Restore_Milestones.
-Error_Renamed:
+ErrHandler:
 430:    Call ShowError(CStr(Erl), CStr(Err.Number) + "-" + Err.Description, "Set_Milestones", "Main", "")
     End Function
 
@@ -269,7 +269,7 @@ Error_Renamed:
         'Written: January 18, 1996
         'Updated: September 29, 2016 - Remove deprecated code & Check MSOProject deprecated code
         '******************************************************************
-10:     On Error GoTo Error_Renamed
+10:     On Error GoTo ErrHandler
 
 20:     objProject.SelectBeginning()
 30:     If IsNumeric(objProject.ActiveSelection.Tasks.Count) Then
@@ -284,7 +284,7 @@ Error_Renamed:
 90:     Exit Function
 
 ' Returns False without ShowError, and the caller shows its own message.
-Error_Renamed:
+ErrHandler:
 100:    AreThereRecords = False
     End Function
 
@@ -349,7 +349,7 @@ Error_Renamed:
         '******************************************************************
 10:
 20:
-30:     On Error GoTo Error_Renamed
+30:     On Error GoTo ErrHandler
 
 40:     FilterFile = False
 
@@ -460,7 +460,7 @@ Error_Renamed:
 770:    Exit Function
 
 ' Returns False. The filter may be partly rewritten at this point.
-Error_Renamed:
+ErrHandler:
 780:    Call ShowError(CStr(Erl), CStr(Err.Number) + "-" + Err.Description, "FilterFile", "Main", "")
     End Function
 
@@ -725,7 +725,7 @@ Error_Renamed:
         'Updated: September 29, 2016 - Remove deprecated code & Check MSOProject deprecated code
         '******************************************************************
 10:
-20:     On Error GoTo Error_Renamed
+20:     On Error GoTo ErrHandler
 
         ' As an Integer, the index is capped at 32,767 rows, the same cap as ii in Set_Milestones.
         Dim i As Integer
@@ -762,7 +762,7 @@ Error_Renamed:
 
 ' Returns False. Rows processed before the error are restored, and later rows keep the Finish No
 ' Later Than constraint.
-Error_Renamed:
+ErrHandler:
 180:    Call ShowError(CStr(Erl), CStr(Err.Number) + "-" + Err.Description, "Restore_Milestones", "Main", "")
     End Function
 
