@@ -30,7 +30,7 @@ Module Common
 
     Public iOptRptType As Integer
     Public iOptSA As Integer
-    Public iPMThreshold As String
+    Public sPMThreshold As String
     Public iCalculationMode As Integer
 
     Public sLADate As String

@@ -140,7 +140,7 @@ ErrHandler:
         sFloatField = SafeFieldConstToFieldName(objProject, settingsProfile.FloatField)
         sSaveLocation = settingsProfile.SaveLoc
         sTARThresh = settingsProfile.TARThresh
-        iPMThreshold = settingsProfile.Threshold
+        sPMThreshold = settingsProfile.Threshold
         sLADate = settingsProfile.LADate
         ' "Status Date" is a literal choice rather than a field constant, so it is stored as is
         ' instead of being looked up.

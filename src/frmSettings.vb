@@ -179,7 +179,7 @@ Partial Public Class frmSettings
 270:        sMsg = sMsg & vbNewLine & "-- IPT or Organization field is invalid"
 280:    End If
 
-290:    iPMThreshold = txtThresh_Impact.Text
+290:    sPMThreshold = txtThresh_Impact.Text
 300:    If IsNumeric(txtThresh_Impact.Text) = False Then
 310:        sMsg = sMsg & vbNewLine & "-- Program milestone impact threshold must be an integer"
 320:    End If
@@ -351,7 +351,7 @@ ErrHandler:
             End If
 
             'post Settings Profile update
-            iPMThreshold = profile.Threshold
+            sPMThreshold = profile.Threshold
             sLADate = profile.LADate
             sTARThresh = profile.TARThresh
 
