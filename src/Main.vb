@@ -796,7 +796,7 @@ ErrHandler:
 50:     Dim iCount As Integer
 60:     Dim sVal As String
 70:     Dim strHandoffs As String
-80:     Dim iPredUniqueID As Long
+80:     Dim iPredIndex As Long
 90:     Dim lIndex As Long
 100:    Dim lULoop As Long
 110:
@@ -828,12 +828,12 @@ ErrHandler:
 
 
 300:                    If sVal <> sPredIPT Then
-310:                        iPredUniqueID = -1
+310:                        iPredIndex = -1
 320:                        If lIndex > -1 Then
                                 'Do lookup of the predecessor and find its handoff entry
 330:                            For lULoop = LBound(HandoffArr) To UBound(HandoffArr)
 340:                                If HandoffArr(lULoop).ID = oTask2.ID Then
-350:                                    iPredUniqueID = lULoop
+350:                                    iPredIndex = lULoop
 360:                                    Exit For
 370:
                                     End If
@@ -842,18 +842,18 @@ ErrHandler:
 390:
                             End If
                             'the predecessor has not handed off to anyone yet
-400:                        If iPredUniqueID = -1 Then
+400:                        If iPredIndex = -1 Then
 410:                            lIndex = lIndex + 1
                                 'report may actually fail due to numbers of handoffs, this should resolve bug - protect the objProject
 420:                            ReDim Preserve HandoffArr(lIndex)
-430:                            iPredUniqueID = lIndex
+430:                            iPredIndex = lIndex
 440:
                             End If
 
                             'Add the handin field
-450:                        If InStr(HandoffArr(iPredUniqueID).ParseVal, "~" & sVal & "~") = 0 Then
-460:                            HandoffArr(iPredUniqueID).ID = oTask2.ID
-470:                            HandoffArr(iPredUniqueID).ParseVal = HandoffArr(iPredUniqueID).ParseVal & "~" & sVal & "~|" & oTask.ID & "^"
+450:                        If InStr(HandoffArr(iPredIndex).ParseVal, "~" & sVal & "~") = 0 Then
+460:                            HandoffArr(iPredIndex).ID = oTask2.ID
+470:                            HandoffArr(iPredIndex).ParseVal = HandoffArr(iPredIndex).ParseVal & "~" & sVal & "~|" & oTask.ID & "^"
 
                                 ' confirm that sVal is in IPT array
 480:                            For lULoop = LBound(IPTArr) To UBound(IPTArr)
