@@ -33,54 +33,34 @@ Public Class ListViewColumnSorter
         Dim X_Data As DateTime
         Dim Y_Data As DateTime
 
-        Dim nLine As Integer
-        nLine = 10
         result = -1
 
         Try
-            nLine = 20
-
-            nLine = 30
             Select Case DataType
                 Case "DATE"
-                    nLine = 40
                     ' Parsing follows the current culture's date format.
                     X_Data = Date.Parse(CType(x, ListViewItem).SubItems(Col).Text)
-                    nLine = 50
                     Y_Data = Date.Parse(CType(y, ListViewItem).SubItems(Col).Text)
-                    nLine = 60
 
                     result = DateTime.Compare(X_Data, Y_Data)
-                    nLine = 70
                 Case "NUMBER"
-                    nLine = 80
                     ' Val reads only the leading number and gives 0 for text, so "12 days" sorts
                     ' as 12; "9" comes before "10" here, unlike the text order.
                     result = Val(CType(x, ListViewItem).SubItems(Col).Text).CompareTo(Val(CType(y, ListViewItem).SubItems(Col).Text))
-                    nLine = 90
                 Case "TEXT", ""
-                    nLine = 100
                     result = ObjCompare.Compare(CType(x, ListViewItem).SubItems(Col).Text, CType(y, ListViewItem).SubItems(Col).Text)
-                    nLine = 110
             End Select
-            nLine = 120
         Catch ex As Exception
-            nLine = 130
 
             result = ObjCompare.Compare(CType(x, ListViewItem).SubItems(Col).Text, CType(y, ListViewItem).SubItems(Col).Text)
 
-            nLine = 140
         End Try
 
 
-        nLine = 150
         ' Negating reverses the order: a result of 1 becomes -1.
         If order = Windows.Forms.SortOrder.Descending Then
-            nLine = 160
             result = result * -1
-            nLine = 170
         End If
-        nLine = 180
         Return result
     End Function
 
