@@ -690,13 +690,13 @@ ErrHandler:
             ' Determine if the PVS equals the variance and
             ' set the PVS and variance for the task variance information
 1110:       If iSummaryVar < iSummaryPVS Then
-1120:           sSIPvariance = sSummaryCode & CInt(iSummaryVar - iSummaryPVS)
+1120:           sSIPvariance = sSummaryCode & (iSummaryVar - iSummaryPVS)
 1130:
             ElseIf iSummaryPVS = iSummaryVar Then
 1140:           sSIPvariance = sSummaryCode & "N/C"
 1150:
             Else
-1160:           sSIPvariance = sSummaryCode & "+" & CInt(iSummaryVar - iSummaryPVS)
+1160:           sSIPvariance = sSummaryCode & "+" & (iSummaryVar - iSummaryPVS)
 1170:
             End If
 

@@ -434,9 +434,7 @@ ErrHandler:
             TemplateSegments = New String() {Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles), "OBTEREL Tools", "Task Review 2024", "Templates"}
         End If
 
-        Dim TemplateLoc As String = Path.Combine(TemplateSegments)
-
-        txtTemplateLoc.Text = TemplateLoc
+        txtTemplateLoc.Text = Path.Combine(TemplateSegments)
         txtSaveLoc.Text = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
     End Sub
 
